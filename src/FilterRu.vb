@@ -59,5 +59,23 @@ Module FilterRu
 
     End Sub
 
+    '区切文字の名称を文字に変換
+    Function KCode(ByVal Name As String) As String
+        Select Case Name
+            Case "なし"
+                KCode = ""
+            Case "半角スペース"
+                KCode = " "
+            Case "Tab(Chr09)"
+                KCode = vbTab
+            Case "CrLf(Chr0D0A)"
+                KCode = vbCrLf
+            Case "Cr(Chr0D)"
+                KCode = vbCr
+            Case Else
+                '任意の文字・終点はそのまま
+                KCode = Name
+        End Select
+    End Function
 
 End Module

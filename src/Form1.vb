@@ -506,6 +506,268 @@ Public Class Form1
 
     End Sub
 
+    'フィルタ処理・キーワードの隣の表・行・列を区切文字リストに
+
+    Sub LineFilter()
+        Dim F() As String
+        Dim SP() As String
+        Dim Key As String
+        Dim Gyo As String
+        Dim TT() As String
+        Dim TX() As Integer
+        Dim TY() As Integer
+        Dim Ln(,) As Integer
+        Dim R() As Integer
+        Dim C() As Integer
+        Dim Cel() As Integer
+        Dim Kys() As Double
+        Dim Tbl() As Boolean
+        Dim Que() As Integer
+        Dim Tate As Boolean
+        Dim Keep As Boolean
+        Dim i, j, k, m, n, s, t, qs, qe As Integer
+        Dim kx, ky, MaxCnt As Integer
+        Dim items As ListViewItem
+
+        '例外を除いたデータ
+        Call FilterBun()
+
+        'フィルタの種類を配列に
+        F = Split(NowFilter, vbTab)
+        If UBound(F) <> 10 Then
+            Call DrowData()
+            Exit Sub
+        ElseIf F(0) = "全てのデータ" Then
+            Call DrowData()
+            Exit Sub
+        End If
+
+        StaBar1.Text = NowFile
+
+        'リストビューを初期設定
+        With ListView1
+            .Clear()
+            .View = View.Details
+            .FullRowSelect = True
+            .GridLines = True
+            .Columns.Add("区切文字", 80, HorizontalAlignment.Left)
+        End With
+
+        'テキストと位置を配列に
+        ReDim TT(UBound(FiltData))
+        ReDim TX(UBound(FiltData))
+        ReDim TY(UBound(FiltData))
+        For i = 0 To UBound(FiltData)
+            SP = Split(FiltData(i), vbCr)
+            TT(i) = SP(1)
+            TX(i) = Val(SP(3))
+            TY(i) = Val(SP(5))
+        Next
+
+        '罫線を配列に (0:x1 1:y1 2:x2 3:y2 4:横線は1)
+        n = -1
+        If Not ReadDfData.XrLine Is Nothing Then
+            n = UBound(ReadDfData.XrLine) + UBound(ReadDfData.YrLine) + 1
+        End If
+        ReDim Ln(n, 4)
+        For i = 0 To n
+            If i <= UBound(ReadDfData.XrLine) Then
+                SP = Split(ReadDfData.XrLine(i), vbCr)
+                Ln(i, 0) = Val(SP(2))
+                Ln(i, 1) = Val(SP(1))
+                Ln(i, 2) = Val(SP(3))
+                Ln(i, 3) = Val(SP(1))
+                Ln(i, 4) = 1
+            Else
+                SP = Split(ReadDfData.YrLine(i - UBound(ReadDfData.XrLine) - 1), vbCr)
+                Ln(i, 0) = Val(SP(1))
+                Ln(i, 1) = Val(SP(2))
+                Ln(i, 2) = Val(SP(1))
+                Ln(i, 3) = Val(SP(3))
+                Ln(i, 4) = 0
+            End If
+        Next
+
+        Key = Stabar3.Text
+        '行で区切る基準線
+        Tate = (F(1) = "下" Or F(1) = "上" Or F(1) = "左右")
+
+        For k = 0 To UBound(TT)
+            'キーワード (単独は同じデータ)
+            If Key <> "" And (FiltData(k) = Key Or InStr(TT(k), Key) <> 0) Then
+                kx = TX(k)
+                ky = TY(k)
+                R = New Integer() {}
+                C = New Integer() {}
+
+                Select Case F(1)
+                    Case "上下"
+                        '上下の罫線に挟まれた１行
+                        i = NearLine(Ln, "上", kx, ky)
+                        j = NearLine(Ln, "下", kx, ky)
+                        If i <> -1 And j <> -1 Then
+                            R = New Integer() {Ln(i, 1), Ln(j, 1)}
+                            For t = 0 To n
+                                If Ln(t, 4) = 0 AndAlso Ln(t, 1) < Ln(j, 1) AndAlso Ln(t, 3) > Ln(i, 1) AndAlso Ln(t, 0) >= Math.Min(Ln(i, 0), Ln(j, 0)) - 1 AndAlso Ln(t, 0) <= Math.Max(Ln(i, 2), Ln(j, 2)) + 1 Then
+                                    Call AddEdge(C, Ln(t, 0))
+                                End If
+                            Next
+                        End If
+                    Case "左右"
+                        '左右の罫線に挟まれた１列
+                        i = NearLine(Ln, "左", kx, ky)
+                        j = NearLine(Ln, "右", kx, ky)
+                        If i <> -1 And j <> -1 Then
+                            C = New Integer() {Ln(i, 0), Ln(j, 0)}
+                            For t = 0 To n
+                                If Ln(t, 4) = 1 AndAlso Ln(t, 0) < Ln(j, 0) AndAlso Ln(t, 2) > Ln(i, 0) AndAlso Ln(t, 1) >= Math.Min(Ln(i, 1), Ln(j, 1)) - 1 AndAlso Ln(t, 1) <= Math.Max(Ln(i, 3), Ln(j, 3)) + 1 Then
+                                    Call AddEdge(R, Ln(t, 1))
+                                End If
+                            Next
+                        End If
+                    Case Else
+                        '最初の罫線とつながる罫線すべてで表
+                        s = NearLine(Ln, F(1), kx, ky)
+                        If s <> -1 Then
+                            ReDim Tbl(n)
+                            ReDim Que(n)
+                            Tbl(s) = True
+                            Que(0) = s
+                            qs = 0
+                            qe = 1
+                            Do While qs < qe
+                                i = Que(qs)
+                                qs = qs + 1
+                                For t = 0 To n
+                                    '交わるか、端が１以内
+                                    If Not Tbl(t) AndAlso Ln(t, 0) <= Ln(i, 2) + 1 AndAlso Ln(i, 0) <= Ln(t, 2) + 1 AndAlso Ln(t, 1) <= Ln(i, 3) + 1 AndAlso Ln(i, 1) <= Ln(t, 3) + 1 Then
+                                        Tbl(t) = True
+                                        Que(qe) = t
+                                        qe = qe + 1
+                                    End If
+                                Next
+                            Loop
+                            For t = 0 To qe - 1
+                                If Ln(Que(t), 4) = 1 Then
+                                    Call AddEdge(R, Ln(Que(t), 1))
+                                Else
+                                    Call AddEdge(C, Ln(Que(t), 0))
+                                End If
+                            Next
+                        End If
+                End Select
+                Array.Sort(R)
+                Array.Sort(C)
+
+                'セルの並び (縦リストは列ごと)
+                For m = 0 To Math.Max(UBound(R), 0) * Math.Max(UBound(C), 0) - 1
+                    If F(2) = "縦リスト" Then
+                        i = m Mod UBound(R)
+                        j = m \ UBound(R)
+                    Else
+                        i = m \ UBound(C)
+                        j = m Mod UBound(C)
+                    End If
+
+                    'キーワードの処理
+                    Select Case F(5)
+                        Case "キーワード～終点"
+                            If Tate Then Keep = R(i) > ky Else Keep = C(j) > kx
+                        Case "始点～キーワード"
+                            If Tate Then Keep = R(i + 1) < ky Else Keep = C(j + 1) < kx
+                        Case Else
+                            Keep = True
+                    End Select
+
+                    If Keep Then
+                        'セル内のテキストを優先順位で並べる
+                        Cel = New Integer() {}
+                        Kys = New Double() {}
+                        For t = 0 To UBound(TT)
+                            If TX(t) >= C(j) And TX(t) < C(j + 1) And TY(t) >= R(i) And TY(t) < R(i + 1) Then
+                                ReDim Preserve Cel(UBound(Cel) + 1)
+                                ReDim Preserve Kys(UBound(Kys) + 1)
+                                Cel(UBound(Cel)) = t
+                                If F(4) = "縦優先" Then
+                                    Kys(UBound(Kys)) = TY(t) * 1000000.0 + TX(t)
+                                Else
+                                    Kys(UBound(Kys)) = TX(t) * 1000000.0 + TY(t)
+                                End If
+                            End If
+                        Next
+                        Array.Sort(Kys, Cel)
+
+                        '空白セル
+                        If UBound(Cel) <> -1 Or F(3) <> "無視" Then
+                            '表は行の最後を改行に
+                            If F(2) = "表" And ListView1.Items.Count <> 0 And Gyo <> k & ":" & i Then
+                                ListView1.Items(ListView1.Items.Count - 1).Text = F(8)
+                            End If
+                            Gyo = k & ":" & i
+
+                            items = New ListViewItem(F(7))
+                            For t = 0 To UBound(Cel)
+                                items.SubItems.Add(TT(Cel(t)))
+                            Next
+                            ListView1.Items.Add(items)
+                            MaxCnt = Math.Max(MaxCnt, UBound(Cel) + 1)
+                        End If
+                    End If
+                Next
+            End If
+        Next
+
+        With ListView1
+            If .Items.Count <> 0 Then
+                .Items(.Items.Count - 1).Text = "終点"
+            End If
+            For t = 1 To MaxCnt
+                .Columns.Add("テキスト" & t, 100, HorizontalAlignment.Left)
+            Next
+        End With
+    End Sub
+
+    '基準線の方向で一番近い罫線 (無ければ -1)
+    Function NearLine(ByVal Ln(,) As Integer, ByVal Muki As String, ByVal kx As Integer, ByVal ky As Integer) As Integer
+        Dim i As Integer
+        Dim d As Integer
+        Dim Mind As Integer
+        Dim Span As Boolean
+
+        NearLine = -1
+        For i = 0 To UBound(Ln)
+            Select Case Muki
+                Case "下"
+                    d = Ln(i, 1) - ky
+                    Span = Ln(i, 4) = 1 And Ln(i, 0) <= kx And kx <= Ln(i, 2)
+                Case "上"
+                    d = ky - Ln(i, 1)
+                    Span = Ln(i, 4) = 1 And Ln(i, 0) <= kx And kx <= Ln(i, 2)
+                Case "右"
+                    d = Ln(i, 0) - kx
+                    Span = Ln(i, 4) = 0 And Ln(i, 1) <= ky And ky <= Ln(i, 3)
+                Case "左"
+                    d = kx - Ln(i, 0)
+                    Span = Ln(i, 4) = 0 And Ln(i, 1) <= ky And ky <= Ln(i, 3)
+                Case Else
+                    Exit Function
+            End Select
+            If Span And d > 0 And (NearLine = -1 Or d < Mind) Then
+                NearLine = i
+                Mind = d
+            End If
+        Next
+    End Function
+
+    '罫線の位置を重複なしで追加
+    Sub AddEdge(ByRef E() As Integer, ByVal v As Integer)
+        If Array.IndexOf(E, v) <> -1 Then
+            Exit Sub
+        End If
+        ReDim Preserve E(UBound(E) + 1)
+        E(UBound(E)) = v
+    End Sub
+
     '検索処理
 
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllKey.Click
