@@ -1,0 +1,76 @@
+Imports System.Reflection
+Imports WindowsApplication9
+
+'フォームとメニューを共有するため順番に実行
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Module Helper
+    'テスト用の図面 (0-1000 の格子、縦は下向き)
+    Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "DfClipTest")
+
+    'モーダルダイアログが開いたら、ユーザーのように操作する
+    Sub OnDialog(Of T As Form)(ByVal Act As Action(Of T))
+        Dim Tm As New Timer
+        Tm.Interval = 100
+        AddHandler Tm.Tick, Sub()
+                                Dim W As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                If W IsNot Nothing AndAlso W.Visible Then
+                                    Tm.Stop()
+                                    Act(W)
+                                End If
+                            End Sub
+        Tm.Start()
+    End Sub
+
+    '起動 (Form5 は OK で閉じる)
+    Function ShowForm1() As Form1
+        Dim F As New Form1
+        Call OnDialog(Of Form5)(Sub(W) W.Button1.PerformClick())
+        F.Show()
+        Return F
+    End Function
+
+    'ファイルを ListView1 にドロップ
+    Sub Drop(ByVal F As Form1, ByVal ParamArray Paths() As String)
+        Dim M As MethodInfo = GetType(Control).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance)
+        M.Invoke(F.ListView1, New Object() {New DragEventArgs(New DataObject(DataFormats.FileDrop, Paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+    End Sub
+
+    Function Txt(ByVal s As String, ByVal x As Integer, ByVal y As Integer) As String
+        Return "  0|TEXT|100|AcDbText| 10|" & x & "| 20|" & (1000 - y) & "|  1|" & s
+    End Function
+
+    Function Lin(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer) As String
+        Return "  0|LINE|100|AcDbLine| 10|" & x1 & "| 20|" & (1000 - y1) & "| 11|" & x2 & "| 21|" & (1000 - y2)
+    End Function
+
+    '図面を書く ($EXTMAX 1000,1000)
+    Function WriteDxf(ByVal Name As String, ByVal ParamArray Ents() As String) As String
+        '区切りは Windows と同じ \ (MONO_IOMAP=all)
+        Dim P As String = Dir & "\" & Name
+        Dim S As String = "  0|SECTION|  2|HEADER|  9|$EXTMAX| 10|1000.0| 20|1000.0|  0|ENDSEC|  0|SECTION|  2|ENTITIES|" & String.Join("|", Ents) & "|  0|ENDSEC|  0|EOF|"
+        Directory.CreateDirectory(Dir)
+        File.WriteAllText(Path.Combine(Dir, Name), S.Replace("|", vbCrLf))
+        Return P
+    End Function
+
+    '3x3 の表 (右下のセルは空白) と、表の四方のキーワード
+    Function TableDxf(ByVal Name As String) As String
+        Dim E As New List(Of String)
+        Dim i As Integer
+        For i = 0 To 3
+            E.Add(Lin(125, 250 + i * 125, 875, 250 + i * 125))
+            E.Add(Lin(125 + i * 250, 250, 125 + i * 250, 625))
+        Next
+        E.AddRange({Txt("SHITA", 250, 125), Txt("UE", 500, 750), Txt("MIGI", 60, 425), Txt("HIDARI", 940, 425)})
+        E.AddRange({Txt("H1", 250, 300), Txt("H2", 500, 300), Txt("H3", 750, 300)})
+        E.AddRange({Txt("A1", 250, 425), Txt("A2", 500, 425), Txt("A3", 750, 425)})
+        E.AddRange({Txt("B1", 250, 550), Txt("B2", 500, 550)})
+        Return WriteDxf(Name, E.ToArray())
+    End Function
+
+    '区切文字リストの行: 区切文字=値,値
+    Function Rows(ByVal F As Form1) As String
+        Return String.Join("|", F.ListView1.Items.Cast(Of ListViewItem)().Select(Function(I) I.Text & "=" & String.Join(",", I.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Skip(1).Select(Function(S) S.Text))))
+    End Function
+End Module
