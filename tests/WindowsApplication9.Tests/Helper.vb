@@ -25,6 +25,8 @@ Module Helper
     '起動 (Form5 は OK で閉じる)
     Function ShowForm1() As Form1
         Dim F As New Form1
+        '初回起動と同じ状態から
+        File.Delete(Application.StartupPath & "/Log.Dwl")
         Call OnDialog(Of Form5)(Sub(W) W.Button1.PerformClick())
         F.Show()
         Return F
@@ -67,6 +69,13 @@ Module Helper
         E.AddRange({Txt("A1", 250, 425), Txt("A2", 500, 425), Txt("A3", 750, 425)})
         E.AddRange({Txt("B1", 250, 550), Txt("B2", 500, 550)})
         Return WriteDxf(Name, E.ToArray())
+    End Function
+
+    'プリセットの１項目を変えたもの
+    Function Preset(ByVal No As Integer, ByVal Fld As Integer, ByVal Value As String) As String
+        Dim P() As String = Split(FilType(No), vbTab)
+        P(Fld) = Value
+        Return Join(P, vbTab)
     End Function
 
     '区切文字リストの行: 区切文字=値,値
