@@ -8,13 +8,13 @@ Module Helper
     'テスト用の図面 (0-1000 の格子、縦は下向き)
     Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "DfClipTest")
 
-    'モーダルダイアログが開いたら、ユーザーのように操作する
-    Sub OnDialog(Of T As Form)(ByVal Act As Action(Of T))
+    'モーダルダイアログ (Title があればその題名のもの) が開いたら、ユーザーのように操作する
+    Sub OnDialog(Of T As Form)(ByVal Act As Action(Of T), Optional ByVal Title As String = Nothing)
         Dim Tm As New Timer
         Tm.Interval = 100
         AddHandler Tm.Tick, Sub()
-                                Dim W As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                If W IsNot Nothing AndAlso W.Visible Then
+                                Dim W As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(D) D.Visible AndAlso (Title Is Nothing OrElse D.Text = Title))
+                                If W IsNot Nothing Then
                                     Tm.Stop()
                                     Act(W)
                                 End If
@@ -22,12 +22,25 @@ Module Helper
         Tm.Start()
     End Sub
 
+    'InputBox に入力して OK
+    Sub Answer(ByVal Title As String, ByVal Value As String)
+        Call OnDialog(Of Form)(Sub(W)
+                                   W.Controls.OfType(Of TextBox)().First().Text = Value
+                                   W.AcceptButton.PerformClick()
+                               End Sub, Title)
+    End Sub
+
+    'ユーザーのクリック (Click イベント)
+    Sub ClickOn(ByVal C As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, New Object() {EventArgs.Empty})
+    End Sub
+
     '起動 (Form5 は OK で閉じる)
-    Function ShowForm1() As Form1
+    Function ShowForm1(Optional ByVal Act As Action(Of Form5) = Nothing) As Form1
         Dim F As New Form1
         '初回起動と同じ状態から
         File.Delete(Application.StartupPath & "/Log.Dwl")
-        Call OnDialog(Of Form5)(Sub(W) W.Button1.PerformClick())
+        Call OnDialog(Of Form5)(If(Act, Sub(W) W.Button1.PerformClick()))
         F.Show()
         Return F
     End Function

@@ -4,8 +4,13 @@ Public Class StartTests
     <Fact>
     Sub Start()
         Dim Log As String = Application.StartupPath & "/Log.Dwl"
-        File.Delete(Log)
-        Using F As Form1 = ShowForm1()
+        Dim Title As String = ""
+        'Enter で閉じる
+        Using F As Form1 = ShowForm1(Sub(W)
+                                         Title = W.Label1.Text
+                                         W.AcceptButton.PerformClick()
+                                     End Sub)
+            Assert.Equal("DfClip Light", Title)
             Assert.Equal("DfClip Light", F.Text)
             Assert.Equal(3, F.StatusBar1.Panels.Count)
             Assert.Equal("全てのデータ", StaBar2.Text)
