@@ -5,7 +5,7 @@ Imports WindowsApplication9
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Module Helper
-    'テスト用の図面 (0-1000 の格子、縦は下向き)
+    'テスト用の図面と出力の置き場
     Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "DfClipTest")
 
     'モーダルダイアログ (Title があればその題名のもの) が開いたら、ユーザーのように操作する
@@ -51,6 +51,7 @@ Module Helper
         M.Invoke(F.ListView1, New Object() {New DragEventArgs(New DataObject(DataFormats.FileDrop, Paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
     End Sub
 
+    '図面のテキストと線 (位置は 0-1000 の格子、縦は下向き)
     Function Txt(ByVal s As String, ByVal x As Integer, ByVal y As Integer) As String
         Return "  0|TEXT|100|AcDbText| 10|" & x & "| 20|" & (1000 - y) & "|  1|" & s
     End Function
