@@ -60,7 +60,7 @@ Public Class Form2
         If CheckBox2.Checked = True Then FilBub = True Else FilBub = False
 
         ' Changes reach ReigaiData, FilAll and FilBub only through this button.
-        Dispose()
+        Close()
     End Sub
 
     Private Sub AddItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddItem.Click

@@ -6,7 +6,7 @@ Imports WindowsApplication9
 
 Module Helper
     'テスト用の図面と出力の置き場
-    Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "DfClipTest")
+    Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "WindowsApplication9Test")
 
     'モーダルダイアログ (Title があればその題名のもの) が開いたら、ユーザーのように操作する
     Sub OnDialog(Of T As Form)(ByVal Act As Action(Of T), Optional ByVal Title As String = Nothing)

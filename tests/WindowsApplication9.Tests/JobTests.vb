@@ -118,6 +118,7 @@ Public Class JobTests
                                         W.Button1.PerformClick()
                                     End Sub)
             F.Reigai.PerformClick()
+            Assert.True(F.Enabled)
             Assert.Equal("AB/完全一致/True,X/部分一致/False", Shown)
             Assert.Equal({"AB" & vbTab & "Chack:" & vbTab & "完全一致" & vbTab & "True", "Y" & vbTab & "Chack:" & vbTab & "部分一致" & vbTab & "True"}, ReigaiData)
             Assert.True(FilAll And FilBub)
