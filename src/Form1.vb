@@ -159,9 +159,9 @@ Public Class Form1
 
         '改行を含むデータのみ
         FiltData = Filter(OlnalData, vbCr, True, CompareMethod.Binary)
-        ' If no entry holds a carriage return, the search does nothing and the history is left
-        ' unchanged.
-        If UBound(FiltData) = -1 Then
+        ' If no entry holds a carriage return, or the term is empty (Cancel), the search does
+        ' nothing and the history is left unchanged.
+        If UBound(FiltData) = -1 Or Data = "" Then
         Else
 
             Call FilterBun()
@@ -180,13 +180,14 @@ Public Class Form1
             '検索項目が検索履歴のどれに当たるか
             Dim KenData() As String
             KenData = Filter(K, vbTab & Data & vbTab, False, vbBinaryCompare)
+            ' Repeated terms, such as empty slots, may all go, so the list is kept at nine.
+            ReDim Preserve KenData(8)
 
             '検索履歴にデータ追加
             KenLog(0).Text = Data
 
             ' KenData(0..8) fill slots 1..9 behind the new term. If the term was not in the
-            ' history, ten entries remain and the oldest is dropped. If it was, it moves to the
-            ' top.
+            ' history, the oldest is dropped. If it was, it moves to the top.
             For i = 1 To 9
                 KenLog(i).Text = Replace(KenData(i - 1), vbTab, "", 1, , CompareMethod.Binary)
             Next
@@ -465,9 +466,9 @@ Public Class Form1
 
         StaBar1.Text = NowFile
 
-        ' When nothing matched, the list keeps its previous rows and only the file name is
-        ' refreshed.
+        ' When nothing matched, the list is emptied.
         If UBound(FiltData) = -1 Then
+            ListView1.Clear()
             Exit Sub
         End If
 
@@ -820,13 +821,14 @@ Public Class Form1
             SK(i) = vbTab & KeyLog(i).Text & vbTab
         Next
         ' The same tab-wrapping removes only the exact keyword. Joining with the keyword in front
-        ' and splitting again gives the list with KeyW first. Slots 0..9 are read back, so an
-        ' eleventh item is dropped.
+        ' and splitting again gives the list with KeyW first. It is kept at ten items, so an
+        ' eleventh is dropped and repeated empty slots leave blanks at the end.
         SK2 = Filter(SK, vbTab & KeyW & vbTab, False, 0)
         Dim SK3 As String
         '2009y
         SK3 = KeyW & vbCr & Join(SK2, vbCr)
         SK2 = Split(SK3, vbCr, -1, CompareMethod.Binary)
+        ReDim Preserve SK2(9)
         For i = 0 To 9
             KeyLog(i).Text = Replace(SK2(i), vbTab, "", 1, -1, CompareMethod.Binary)
         Next
@@ -1031,12 +1033,12 @@ Public Class Form1
 
         ReDim ReigaiData(UBound(NewRei))
         i = 0
-        ' Each pass keeps NewRei(0) and then drops every remaining entry that contains it as a
-        ' substring, so repeated entries end up once, in first-seen order.
+        ' Each pass keeps NewRei(0) and then drops every remaining entry equal to it, so
+        ' repeated entries end up once, in first-seen order.
         Do
             ReigaiData(i) = NewRei(0)
             i = i + 1
-            NewRei = Filter(NewRei, NewRei(0), False, CompareMethod.Binary)
+            NewRei = Array.FindAll(NewRei, Function(Rei) Rei <> ReigaiData(i - 1))
         Loop Until UBound(NewRei) = -1
         ' The slots left after de-duplication hold no tab, so filtering on a tab leaves only the
         ' real entries.

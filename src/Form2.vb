@@ -65,6 +65,7 @@ Public Class Form2
 
     Private Sub AddItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddItem.Click
         Dim Tx As String = InputBox("テキストを入力してください", "フィルタの追加")
+        If Tx = "" Then Exit Sub
         With ListView1.Items.Add(New ListViewItem(Tx))
             ' New entries start as exact match and enabled.
             .SubItems.Add("完全一致")

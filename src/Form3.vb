@@ -40,6 +40,7 @@ Public Class Form3
             SettingData = ListView1.SelectedItems.Item(0).Index
             Me.Hide()
             Form5.ShowDialog()
+            Form5.Dispose()
             Me.Show()
             Call ReDrow()
         End If

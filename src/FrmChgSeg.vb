@@ -81,9 +81,9 @@ Public Class FrmChgSeg
 
             i += 1
         Loop Until i > 9
-        ' Rebuilds the record by joining every field with tabs, then appends a tab and field 9.
-        ' For example, the fields A, B, ..., J, True become "A\tB\t...\tJ\tTrue\tJ".
-        FilType(SettingData) = Join(item, vbTab) & vbTab & item(9)
+        ' Rebuilds the record by joining every field with tabs.
+        ' For example, the fields A, B, ..., J, True become "A\tB\t...\tJ\tTrue".
+        FilType(SettingData) = Join(item, vbTab)
     End Sub
 
     ''' <summary>
@@ -473,13 +473,13 @@ Public Class FrmChgSeg
                     ListView1.Items.Item(a).SubItems(1).Text = s
                 End If
 
-            ' No empty check here. Cancel stores an empty string, which Coment then describes as a
-            ' custom delimiter.
+            ' As with the name, Cancel or empty input keeps the old delimiter. なし stands for
+            ' no delimiter.
             Case 6 To 8 '改列 改行 区切り文字
                 'UPGRADE_WARNING: オブジェクト ListView1.Items の既定プロパティを解決できません。 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"' をクリックしてください。
                 s = InputBox("区切り文字を入力してください。", "区切り文字変更", ListView1.Items.Item(a).SubItems(1).Text)
                 'UPGRADE_WARNING: オブジェクト ListView1.Items の既定プロパティを解決できません。 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"' をクリックしてください。
-                ListView1.Items.Item(a).SubItems(1).Text = s
+                If s <> "" Then ListView1.Items.Item(a).SubItems(1).Text = s
             Case 9  '出力先
                 With flg
                     .Filter = "テキストファイル|*.txt|ＣＳＶファイル|*.csv"

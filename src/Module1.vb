@@ -53,6 +53,8 @@ Module Module1
         tCntTxt = 0
         tCntBlk = 0
         tCntLn = 0
+        ' Finally closes file number 1 even when a read fails.
+        Try
         Do Until EOF(1)
             tTxtData = LineInput(1)
             ' Keywords go through ESpc, so case, surrounding spaces and full-width letters do not
@@ -85,13 +87,16 @@ Module Module1
                 Case "TEXT"
                     tCnt = 4
                     ReDim tTxtData2(10)
+                    ' Group 41, the width factor, is 1 when it is left out.
+                    tTxtData2(7) = "1"
                 Case "MTEXT"
                     tCnt = 4
                     ReDim tTxtData2(10)
+                ' Only after TEXT or MTEXT, so attributes, which also carry AcDbText, are skipped.
                 Case "ACDBTEXT"
-                    tCnt = 5
+                    If tCnt = 4 Then tCnt = 5
                 Case "ACDBMTEXT"
-                    tCnt = 5
+                    If tCnt = 4 Then tCnt = 5
                 Case "LINE"
                     tCnt = 6
                     ReDim tTxtData2(4)
@@ -100,6 +105,9 @@ Module Module1
                 Case "INSERT"
                     tCnt = 8
                     ReDim tTxtData2(5)
+                    ' Scales 41 and 42 are 1 when they are left out.
+                    tTxtData2(4) = "1"
+                    tTxtData2(5) = "1"
                 Case "ACDBBLOCKREFERENCE"
                     tCnt = 9
                 Case "LWPOLYLINE"
@@ -160,7 +168,8 @@ Module Module1
                             Input(1, tTxtData)
                             tTxtData2(3) = tTxtData
                         Case "  1"
-                            Input(1, tTxtData)
+                            ' The whole line, because Input would stop at a comma in the text.
+                            tTxtData = LineInput(1)
                             tTxtData2(4) = tTxtData
                         Case " 11"
                             Input(1, tTxtData)
@@ -192,7 +201,7 @@ Module Module1
                             ' width of 5, a half height of 1.25, a distance of about 5.154 and an
                             ' angle of about 14.04 degrees to the estimated centre of the text.
                             tPos = Math.Sqrt(tPos2 ^ 2 + tPos1 ^ 2)
-                            ' A missing width factor or an empty string makes the half width 0.
+                            ' An empty string or an MTEXT without group 41 makes the half width 0.
                             ' This guard avoids dividing by zero, and the offset then points
                             ' straight along the rotation.
                             If tPos2 = 0 Then
@@ -277,7 +286,7 @@ Module Module1
                                 If tPos2 = 0 Then
                                     tDyo = 0
                                 Else
-                                    tDyo = Math.Atan(tPos1 / tPos2) / 3.14 * 180 * 2
+                                    tDyo = Math.Atan(tPos1 / tPos2) / 3.14 * 180
                                 End If
                                 tPos2 = Math.Cos(tAng * tDyo) * tPos + Val(tTxtData2(1))
                                 tPos1 = Math.Sin(tAng * tDyo) * tPos + Val(tTxtData2(2))
@@ -290,7 +299,7 @@ Module Module1
                                 If tPos2 = 0 Then
                                     tDyo = 0
                                 Else
-                                    tDyo = Math.Atan(tPos1 / tPos2) / 3.14 * 180 * 2
+                                    tDyo = Math.Atan(tPos1 / tPos2) / 3.14 * 180
                                 End If
                                 tPos2 = Math.Cos(tAng * tDyo) * tPos + Val(tTxtData2(1))
                                 tPos1 = Math.Sin(tAng * tDyo) * tPos + Val(tTxtData2(2))
@@ -352,9 +361,9 @@ Module Module1
                         Case " 42"
                             Input(1, tTxtData)
                             tTxtData2(5) = tTxtData
-                            ' The record is written only when group 42 arrives, so an INSERT
-                            ' without a Y scale is never expanded. Insert layout: fields 4 name, 5
-                            ' and 6 insertion point, 7 and 8 scales.
+                        Case "  0"
+                            ' The record is written when the next entity starts. Insert layout:
+                            ' fields 4 name, 5 and 6 insertion point, 7 and 8 scales.
                             tDfData2(tCntLn) = "Ins:" + vbCr + "Loc:" + vbCr + tTxtData2(0) + vbCr + "Bna:" + vbCr + tTxtData2(1) + vbCr + tTxtData2(2) + vbCr + tTxtData2(3) + vbCr + tTxtData2(4) + vbCr + tTxtData2(5) + vbCr
                             tCntLn = tCntLn + 1
                             tCnt = 0
@@ -398,16 +407,18 @@ Module Module1
                     End Select
             End Select
         Loop
+        Finally
         ReDim tCntTag(0)
         tCntTag(0) = 1
         ' Closes file number 1.
         FileClose(tCntTag)
+        End Try
         tDfBlkData = Filter(tDfData2, "Blk:", True, vbBinaryCompare)
         tDfInsData = Filter(tDfData2, "Ins:", True, vbBinaryCompare)
         tDfTextData = Filter(tDfData2, "Text:", True, vbBinaryCompare)
-        ' Texts go into a 30001-slot array so that texts copied from block inserts can be appended
-        ' after them. tCntTxt is the next free slot.
-        ReDim tDfData3(30000)
+        ' Texts go into an array with 30000 more slots so that texts copied from block inserts can
+        ' be appended after them. tCntTxt is the next free slot.
+        ReDim tDfData3(UBound(tDfTextData) + 30000)
         For tI = 0 To UBound(tDfTextData)
             tDfData3(tI) = tDfTextData(tI)
         Next
@@ -416,7 +427,7 @@ Module Module1
         tDfTextData = Filter(tDfData2, "Line:", True, vbBinaryCompare)
         ' ReDim without Preserve wipes tDfData2, so the lines have to be copied into tDfTextData
         ' first.
-        ReDim tDfData2(30000)
+        ReDim tDfData2(UBound(tDfTextData) + 30000)
         For tI = 0 To UBound(tDfTextData)
             tDfData2(tI) = tDfTextData(tI)
         Next
@@ -442,9 +453,9 @@ Module Module1
                         tDfData3(tCntTxt) = "Text:" & vbCr & tDyo4(1) & vbCr & "Xr:" & vbCr & Val(tDyo4(3)) * Val(tTxtData2(7)) + Val(tTxtData2(5)) & vbCr & "Yr:" & vbCr & Val(tDyo4(5)) * Val(tTxtData2(8)) + Val(tTxtData2(6)) & vbCr
                         tCntTxt = tCntTxt + 1
 
-                        ' The check runs after the increment, so at most 30000 entries are kept.
+                        ' The check runs after the increment and stops at the last slot.
                         ' End stops the whole application.
-                        If tCntTxt = 30000 Then
+                        If tCntTxt = UBound(tDfData3) Then
                             MsgBox("ERR")
                             End
                         End If
@@ -458,7 +469,7 @@ Module Module1
                         tDfData2(tCntLn) = "Line:" & vbCr & Val(tDyo4(1)) * Val(tTxtData2(7)) + Val(tTxtData2(5)) & vbCr & Val(tDyo4(2)) * Val(tTxtData2(8)) + Val(tTxtData2(6)) & vbCr & Val(tDyo4(3)) * Val(tTxtData2(7)) + Val(tTxtData2(5)) & vbCr & Val(tDyo4(4)) * Val(tTxtData2(8)) + Val(tTxtData2(6)) & vbCr
                         tCntLn = tCntLn + 1
 
-                        If tCntLn = 30000 Then
+                        If tCntLn = UBound(tDfData2) Then
                             MsgBox("ERR")
                             End
                         End If
@@ -473,10 +484,10 @@ Module Module1
         tDfDatao = Filter(tDfDatao, "Blk:", True, vbBinaryCompare)
         For tI = 0 To UBound(tDfDatao)
             tTxtData2 = Split(tDfDatao(tI), vbCr)
-            ' Drops every record that contains a handle from a {BLKREFS block. This leaves model
-            ' geometry and the copies made from inserts.
-            tDfData3 = Filter(tDfData3, tTxtData2(1) & vbCr, False, vbBinaryCompare)
-            tDfData2 = Filter(tDfData2, tTxtData2(1) & vbCr, False, vbBinaryCompare)
+            ' Drops every record owned by a {BLKREFS block. This leaves model geometry and the
+            ' copies made from inserts.
+            tDfData3 = Filter(tDfData3, "Loc:" & vbCr & tTxtData2(1) & vbCr, False, vbBinaryCompare)
+            tDfData2 = Filter(tDfData2, "Loc:" & vbCr & tTxtData2(1) & vbCr, False, vbBinaryCompare)
         Next
         ' Only EXTMAX is used, so coordinates fill 0-1000 only when the lower extent is at the
         ' origin. Y is flipped so that 0 is the top. Example: with Xmax 420 and Ymax 297, (210,

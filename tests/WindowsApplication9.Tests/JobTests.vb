@@ -70,6 +70,14 @@ Public Class JobTests
             Assert.Equal("ABC,XA", Texts(F))
             Assert.Equal({"A", "E", "Nothing"}, KenLog.Take(3).Select(Function(M) M.Text))
             Assert.Equal(10, KenLog.Count(Function(M) M.Text <> ""))
+            '初期値 Nothing の履歴で再検索、該当なしは空のリスト
+            F.Log3.PerformClick()
+            Assert.Equal("", Texts(F))
+            Assert.Equal({"Nothing", "A", "E"}, KenLog.Take(3).Select(Function(M) M.Text))
+            '空の検索 (キャンセル) は何もしない
+            Call Answer("検索", "")
+            F.LogNew.PerformClick()
+            Assert.Equal("Nothing", KenLog(0).Text)
         End Using
     End Sub
 
@@ -92,6 +100,11 @@ Public Class JobTests
             F.BubAdd.PerformClick()
             Assert.Equal("Z", Texts(F))
             Assert.Equal("AB" & vbTab & "Chack:" & vbTab & "部分一致" & vbTab & "True", ReigaiData(2))
+            '他の項目の一部になる項目も残る
+            ReigaiData = {}
+            Call SelectRows(Drawing(F, "AB", "XAB"), 0, 1)
+            F.AllAdd.PerformClick()
+            Assert.Equal(2, ReigaiData.Length)
         End Using
     End Sub
 
@@ -219,6 +232,9 @@ Public Class JobTests
             Assert.Equal(8, KeyLog.Count(Function(M) M.Text = "Nothing"))
             F.SingleKey.PerformClick()
             Assert.Equal("Text:" & vbCr & "ABC" & vbCr & "Xr:" & vbCr & "100" & vbCr & "Yr:" & vbCr & "500" & vbCr, Stabar3.Text)
+            '初期値 Nothing の過去キーワード
+            F.Key3.PerformClick()
+            Assert.Equal({"Nothing", "DE", "ABC"}, KeyLog.Take(3).Select(Function(M) M.Text))
         End Using
     End Sub
 
@@ -250,6 +266,7 @@ Public Class JobTests
             C.ShowDialog()
             Assert.Equal("キーワードの上下の罫線に挟まれた１行のテキストを取り出します。", Note)
             Assert.Equal("上下", Split(FilType(1), vbTab)(1))
+            Assert.Equal(11, Split(FilType(1), vbTab).Length)
         End Using
     End Sub
 End Class
