@@ -55,7 +55,7 @@ Module FileAccess
 
         i = 0
         ' LOF is the file length in bytes, which is always more than the number of lines left.
-        ReigaiData = New String(CInt(LOF(1))) {}
+        ReDim ReigaiData(LOF(1))
         ' "LOF" is the end marker written by SaveLogData, and every line before it is an exclusion
         ' rule.
         Do Until str = "LOF"

@@ -251,10 +251,7 @@ Public Class Form1
 
         Dim i As Integer
 
-        '全ファイル
-        Dim AllFile As Long
         Dim NewFile As Boolean
-        Dim Nanj(2) As String
 
         'すべてのデータをチェック
         'フィルタの種類を配列に

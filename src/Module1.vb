@@ -6,7 +6,6 @@ Module Module1
     ''' any other way are not recognised.
     ''' </summary>
     Public Function ReadData(ByVal File As String) As DfData
-        Dim tWk As WindowsApplication9.FrmDbg = New WindowsApplication9.FrmDbg
         ' With no file name the caller gets a default DfData whose arrays are Nothing.
         If File = "" Then
             MsgBox("ファイルが選択されていません。")
@@ -34,7 +33,6 @@ Module Module1
         Dim tCntTxt As Integer
         Dim tCntBlk As Integer
         Dim tCntLn As Integer
-        Dim tCntTag() As Integer
         Dim tPos1 As Double
         Dim tPos2 As Double
         Dim tPos3 As Integer
@@ -408,10 +406,7 @@ Module Module1
             End Select
         Loop
         Finally
-        ReDim tCntTag(0)
-        tCntTag(0) = 1
-        ' Closes file number 1.
-        FileClose(tCntTag)
+        FileClose(1)
         End Try
         tDfBlkData = Filter(tDfData2, "Blk:", True, vbBinaryCompare)
         tDfInsData = Filter(tDfData2, "Ins:", True, vbBinaryCompare)
