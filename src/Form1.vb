@@ -768,7 +768,7 @@ Public Class Form1
 
     '検索処理
 
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllKey.Click
+    Private Sub AllKey_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllKey.Click
 
         ' Keyword actions only apply to the テキスト/横位置/縦位置 layout.
         If ListView1.Columns(0).Text = "区切文字" Then
@@ -788,7 +788,7 @@ Public Class Form1
 
     'データ選択
 
-    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SingleKey.Click
+    Private Sub SingleKey_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SingleKey.Click
         Dim Txt As String
 
         If ListView1.SelectedIndices.Count = 0 Then

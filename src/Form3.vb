@@ -35,12 +35,12 @@ Public Class Form3
     ''' rebuilt from FilType after the dialog closes.
     ''' </summary>
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
-        Dim Form5 As New FrmChgSeg
+        Dim SK As New FrmChgSeg
         If ListView1.SelectedItems.Count <> 0 Then
             SettingData = ListView1.SelectedItems.Item(0).Index
             Me.Hide()
-            Form5.ShowDialog()
-            Form5.Dispose()
+            SK.ShowDialog()
+            SK.Dispose()
             Me.Show()
             Call ReDrow()
         End If

@@ -36,15 +36,15 @@ Public Class FrmChgSeg
 
             ' Ten labels, indices 0 to 9. The record needs at least this many fields, or item(i)
             ' below throws IndexOutOfRangeException.
-            Dim count() As String = New String(9) {"名称", "基準線", "リストタイプ", "空白セル", _
+            Dim Koumoku() As String = {"名称", "基準線", "リストタイプ", "空白セル", _
                                     "同じセル内の優先順位", "キーワードの処理", "同じセル内の区切", "改列", "改行", "出力先"}
 
             ' The record must have an eleventh field, item(10), that CBool accepts, such as True,
             ' False or a number. Any other text throws InvalidCastException.
             Dim item() As String = Split(FilType(SettingData), vbTab)
             'アイテム追加
-            For i As Integer = 0 To UBound(count)
-                Dim items As New ListViewItem(count(i))
+            For i As Integer = 0 To UBound(Koumoku)
+                Dim items As New ListViewItem(Koumoku(i))
                 .Items.Add(items)
                 With items.SubItems
                     ' Column 1 holds the raw stored value. Coment and the menu handlers compare
@@ -564,7 +564,7 @@ Public Class FrmChgSeg
         'UPGRADE_WARNING: オブジェクト ListView1.SelectedItems.Item().Index の既定プロパティを解決できません。 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"' をクリックしてください。
         'UPGRADE_WARNING: オブジェクト ListView1.Items の既定プロパティを解決できません。 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"' をクリックしてください。
         With ListView1
-            .Items.Item(.SelectedItems.Item(0).Index).SubItems(1).Text = MenuItem6.Text
+            .Items.Item(.SelectedItems.Item(0).Index).SubItems(1).Text = MenuItem7.Text
         End With
         Coment()
     End Sub
