@@ -114,19 +114,17 @@ TE:
         Dim Str(9) As String
 
 
-        Dim Hus As String = vbTab
-
         ' Each preset has 11 tab-separated fields, and the last one is the visibility flag.
-        Str(0) = "表の取り出し（上）" & Hus & "上" & Hus & "表" & Hus & "認識" & Hus & "縦優先" & Hus & "始点～終点" & Hus & "半角スペース" & Hus & "Tab(Chr09)" & Hus & "Cr(Chr0D)" & Hus & "画面出力" & Hus & "True"
-        Str(1) = "表の取り出し（下）" & Hus & "下" & Hus & "表" & Hus & "認識" & Hus & "縦優先" & Hus & "始点～終点" & Hus & "半角スペース" & Hus & "Tab(Chr09)" & Hus & "Cr(Chr0D)" & Hus & "画面出力" & Hus & "True"
-        Str(2) = "表の取り出し（右）" & Hus & "右" & Hus & "表" & Hus & "認識" & Hus & "縦優先" & Hus & "始点～終点" & Hus & "半角スペース" & Hus & "Tab(Chr09)" & Hus & "Cr(Chr0D)" & Hus & "画面出力" & Hus & "True"
-        Str(3) = "表の取り出し（左）" & Hus & "左" & Hus & "表" & Hus & "認識" & Hus & "縦優先" & Hus & "始点～終点" & Hus & "半角スペース" & Hus & "Tab(Chr09)" & Hus & "Cr(Chr0D)" & Hus & "画面出力" & Hus & "True"
-        Str(4) = "列の取り出し" & Hus & "左右" & Hus & "縦リスト" & Hus & "認識" & Hus & "縦優先" & Hus & "始点～終点" & Hus & "半角スペース" & Hus & "Cr(Chr0D)" & Hus & "なし" & Hus & "画面出力" & Hus & "True"
-        Str(5) = "行の取り出し" & Hus & "上下" & Hus & "縦リスト" & Hus & "認識" & Hus & "横優先" & Hus & "始点～終点" & Hus & "半角スペース" & Hus & "Tab(Chr09)" & Hus & "なし" & Hus & "画面出力" & Hus & "True"
-        Str(6) = "設定７" & Hus & "下" & Hus & "縦リスト" & Hus & "無視" & Hus & "横優先" & Hus & "キーワード～終点" & Hus & "なし" & Hus & "なし" & Hus & "なし" & Hus & "画面出力" & Hus & "False"
-        Str(7) = "設定８" & Hus & "下" & Hus & "縦リスト" & Hus & "無視" & Hus & "横優先" & Hus & "キーワード～終点" & Hus & "なし" & Hus & "なし" & Hus & "なし" & Hus & "画面出力" & Hus & "False"
-        Str(8) = "設定９" & Hus & "下" & Hus & "縦リスト" & Hus & "無視" & Hus & "横優先" & Hus & "キーワード～終点" & Hus & "なし" & Hus & "なし" & Hus & "なし" & Hus & "画面出力" & Hus & "False"
-        Str(9) = "設定１０" & Hus & "下" & Hus & "縦リスト" & Hus & "無視" & Hus & "横優先" & Hus & "キーワード～終点" & Hus & "なし" & Hus & "なし" & Hus & "なし" & Hus & "画面出力" & Hus & "False"
+        Str(0) = "表の取り出し（上）" & vbTab & "上" & vbTab & "表" & vbTab & "認識" & vbTab & "縦優先" & vbTab & "始点～終点" & vbTab & "半角スペース" & vbTab & "Tab(Chr09)" & vbTab & "Cr(Chr0D)" & vbTab & "画面出力" & vbTab & "True"
+        Str(1) = "表の取り出し（下）" & vbTab & "下" & vbTab & "表" & vbTab & "認識" & vbTab & "縦優先" & vbTab & "始点～終点" & vbTab & "半角スペース" & vbTab & "Tab(Chr09)" & vbTab & "Cr(Chr0D)" & vbTab & "画面出力" & vbTab & "True"
+        Str(2) = "表の取り出し（右）" & vbTab & "右" & vbTab & "表" & vbTab & "認識" & vbTab & "縦優先" & vbTab & "始点～終点" & vbTab & "半角スペース" & vbTab & "Tab(Chr09)" & vbTab & "Cr(Chr0D)" & vbTab & "画面出力" & vbTab & "True"
+        Str(3) = "表の取り出し（左）" & vbTab & "左" & vbTab & "表" & vbTab & "認識" & vbTab & "縦優先" & vbTab & "始点～終点" & vbTab & "半角スペース" & vbTab & "Tab(Chr09)" & vbTab & "Cr(Chr0D)" & vbTab & "画面出力" & vbTab & "True"
+        Str(4) = "列の取り出し" & vbTab & "左右" & vbTab & "縦リスト" & vbTab & "認識" & vbTab & "縦優先" & vbTab & "始点～終点" & vbTab & "半角スペース" & vbTab & "Cr(Chr0D)" & vbTab & "なし" & vbTab & "画面出力" & vbTab & "True"
+        Str(5) = "行の取り出し" & vbTab & "上下" & vbTab & "縦リスト" & vbTab & "認識" & vbTab & "横優先" & vbTab & "始点～終点" & vbTab & "半角スペース" & vbTab & "Tab(Chr09)" & vbTab & "なし" & vbTab & "画面出力" & vbTab & "True"
+        Str(6) = "設定７" & vbTab & "下" & vbTab & "縦リスト" & vbTab & "無視" & vbTab & "横優先" & vbTab & "キーワード～終点" & vbTab & "なし" & vbTab & "なし" & vbTab & "なし" & vbTab & "画面出力" & vbTab & "False"
+        Str(7) = "設定８" & vbTab & "下" & vbTab & "縦リスト" & vbTab & "無視" & vbTab & "横優先" & vbTab & "キーワード～終点" & vbTab & "なし" & vbTab & "なし" & vbTab & "なし" & vbTab & "画面出力" & vbTab & "False"
+        Str(8) = "設定９" & vbTab & "下" & vbTab & "縦リスト" & vbTab & "無視" & vbTab & "横優先" & vbTab & "キーワード～終点" & vbTab & "なし" & vbTab & "なし" & vbTab & "なし" & vbTab & "画面出力" & vbTab & "False"
+        Str(9) = "設定１０" & vbTab & "下" & vbTab & "縦リスト" & vbTab & "無視" & vbTab & "横優先" & vbTab & "キーワード～終点" & vbTab & "なし" & vbTab & "なし" & vbTab & "なし" & vbTab & "画面出力" & vbTab & "False"
 
         FileOpen(1, Application.StartupPath & "\Log.Dwl", OpenMode.Append)
         FileClose(1)

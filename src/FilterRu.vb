@@ -1,6 +1,5 @@
 Module FilterRu
     Sub FilterBun()
-        Dim Hus As String = vbTab
         ' With no exclusion rules, this is the final result.
         FiltData = Filter(OlnalData, vbCr)
 
@@ -18,12 +17,12 @@ Module FilterRu
         Dim TTT() As String
 
         '除外完全一致
-        Temp = Filter(ReigaiData, "Chack:" & Hus & "完全一致" & Hus, True)
+        Temp = Filter(ReigaiData, "Chack:" & vbTab & "完全一致" & vbTab, True)
         ' Field 3 enables a rule; the entry whose text equals Buf(0) is removed.
         If FilAll = True And UBound(Temp) <> -1 Then
 
             For i = 0 To UBound(Temp)
-                Buf = Split(Temp(i), Hus)
+                Buf = Split(Temp(i), vbTab)
                 If CBool(Buf(3)) Then
                     FiltData = Filter(FiltData, "Text:" & vbCr & Buf(0) & vbCr, False)
                 End If
@@ -31,7 +30,7 @@ Module FilterRu
         End If
 
         '除外部分一致
-        Temp = Filter(ReigaiData, "Chack:" & Hus & "部分一致" & Hus, True)
+        Temp = Filter(ReigaiData, "Chack:" & vbTab & "部分一致" & vbTab, True)
 
         If FilBub = True And UBound(Temp) <> -1 Then
 
@@ -42,7 +41,7 @@ Module FilterRu
                 TTT(i) = Buf(1)
             Next
             For i = 0 To UBound(Temp)
-                Buf = Split(Temp(i), Hus)
+                Buf = Split(Temp(i), vbTab)
 
                 '表示する場合
                 If CBool(Buf(3)) Then

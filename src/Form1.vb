@@ -1006,9 +1006,6 @@ Public Class Form1
         Dim i As Integer
         Dim NewRei() As String
         Dim tuikasu As Integer
-        Dim Tap As String
-
-        Tap = vbTab
 
         tuikasu = ListView1.SelectedItems.Count
 
@@ -1025,7 +1022,7 @@ Public Class Form1
         For i = UBound(ReigaiData) + 1 To UBound(NewRei)
             ' Each new entry is "text<Tab>Chack:<Tab>mode<Tab>True". The selected index i -
             ' UBound(ReigaiData) - 1 runs from 0 to tuikasu - 1.
-            NewRei(i) = ListView1.SelectedItems(i - UBound(ReigaiData) - 1).Text & Tap & "Chack:" & Tap & Chack & Tap & CStr(True)
+            NewRei(i) = ListView1.SelectedItems(i - UBound(ReigaiData) - 1).Text & vbTab & "Chack:" & vbTab & Chack & vbTab & CStr(True)
         Next
 
         ReDim ReigaiData(UBound(NewRei))
@@ -1039,7 +1036,7 @@ Public Class Form1
         Loop Until UBound(NewRei) = -1
         ' The slots left after de-duplication hold no tab, so filtering on a tab leaves only the
         ' real entries.
-        ReigaiData = Filter(ReigaiData, Tap, True, CompareMethod.Binary)
+        ReigaiData = Filter(ReigaiData, vbTab, True, CompareMethod.Binary)
 
         '再フィルタ
         Call LineFilter()

@@ -47,13 +47,12 @@ Public Class Form2
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim J As Integer
-        Dim Y As String = vbTab
         ' With no rows this becomes ReDim(-1), an empty array, which Form2_Load treats as having
         ' no entries.
         ReDim ReigaiData(ListView1.Items.Count - 1)
         For J = 0 To UBound(ReigaiData)
             With ListView1.Items.Item(J)
-                ReigaiData(J) = .SubItems(0).Text + Y + "Chack:" + Y + .SubItems(1).Text + Y + CStr(.Checked)
+                ReigaiData(J) = .SubItems(0).Text + vbTab + "Chack:" + vbTab + .SubItems(1).Text + vbTab + CStr(.Checked)
             End With
         Next
         If CheckBox1.Checked = True Then FilAll = True Else FilAll = False
