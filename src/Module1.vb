@@ -40,9 +40,9 @@ Module Module1
         Dim tI As Integer
         Dim tNo As Integer
         Dim tDfL As Integer
-        Dim tDyo2 As Double
-        Dim tDyo3 As Double
-        Dim tDyo4() As String
+        Dim tVJust As Double
+        Dim tHJust As Double
+        Dim tMember() As String
         Dim tLwp_x As String
         Dim tLwp_y As String
         Dim tLwp_xx() As String
@@ -208,75 +208,74 @@ Module Module1
                                 tDyo = Math.Atan(tPos1 / tPos2) / 3.14 * 180
                             End If
                             'Textのデータ補正
-                            tDyo3 = Val(tTxtData2(9))
-                            ' tDyo3 is group 72, the horizontal justification. tDyo2 is group 73,
-                            ' the vertical one. Every branch ends with tPos2 and tPos1 holding the
-                            ' estimated centre of the text.
-                            If tDyo3 = 0 Then
-                                tDyo2 = Val(tTxtData2(10))
-                                If tDyo2 = 0 Then
+                            tHJust = Val(tTxtData2(9))
+                            ' tHJust is group 72 and tVJust group 73. Every branch ends with tPos2
+                            ' and tPos1 holding the estimated centre of the text.
+                            If tHJust = 0 Then
+                                tVJust = Val(tTxtData2(10))
+                                If tVJust = 0 Then
                                     tDyo = Val(tTxtData2(8)) + tDyo
                                     tPos2 = Math.Cos(tAng * tDyo) * tPos + Val(tTxtData2(1))
                                     tPos1 = Math.Sin(tAng * tDyo) * tPos + Val(tTxtData2(2))
-                                ElseIf tDyo2 = 1 Then
+                                ElseIf tVJust = 1 Then
                                     tDyo = Val(tTxtData2(8)) + tDyo
                                     tPos2 = Math.Cos(tAng * tDyo) * tPos + Val(tTxtData2(1))
                                     tPos1 = Math.Sin(tAng * tDyo) * tPos + Val(tTxtData2(2))
-                                ElseIf tDyo2 = 2 Then
+                                ElseIf tVJust = 2 Then
                                     tDyo = Val(tTxtData2(8))
                                     ' tPos1 must be worked out before tPos2 is overwritten,
                                     ' because both use the half width held in tPos2.
                                     tPos1 = Math.Sin(tAng * tDyo) * tPos2 + Val(tTxtData2(6))
                                     tPos2 = Math.Cos(tAng * tDyo) * tPos2 + Val(tTxtData2(5))
-                                ElseIf tDyo2 = 3 Then
+                                ElseIf tVJust = 3 Then
                                     tDyo = 360 - tDyo + Val(tTxtData2(8))
                                     tPos2 = Math.Cos(tAng * tDyo) * tPos + Val(tTxtData2(5))
                                     tPos1 = Math.Sin(tAng * tDyo) * tPos + Val(tTxtData2(6))
                                 End If
-                            ElseIf tDyo3 = 1 Then
-                                tDyo2 = Val(tTxtData2(10))
-                                If tDyo2 = 0 Then
+                            ElseIf tHJust = 1 Then
+                                tVJust = Val(tTxtData2(10))
+                                If tVJust = 0 Then
                                     tDyo = Val(tTxtData2(8)) + 90
                                     ' tPos2 is computed first so that tPos1 still holds the half
                                     ' height when it is used.
                                     tPos2 = Math.Cos(tAng * tDyo) * tPos1 + Val(tTxtData2(5))
                                     tPos1 = Math.Sin(tAng * tDyo) * tPos1 + Val(tTxtData2(6))
-                                ElseIf tDyo2 = 1 Then
+                                ElseIf tVJust = 1 Then
                                     tDyo = Val(tTxtData2(8)) + tDyo
                                     tPos2 = Math.Cos(tAng * tDyo) * tPos + Val(tTxtData2(1))
                                     tPos1 = Math.Sin(tAng * tDyo) * tPos + Val(tTxtData2(2))
-                                ElseIf tDyo2 = 2 Then
+                                ElseIf tVJust = 2 Then
                                     ' Centre-aligned middle text already has its alignment point
                                     ' at the centre.
                                     tPos2 = Val(tTxtData2(5))
                                     tPos1 = Val(tTxtData2(6))
-                                ElseIf tDyo2 = 3 Then
+                                ElseIf tVJust = 3 Then
                                     tDyo = Val(tTxtData2(8)) + 270
                                     tPos2 = Val(tTxtData2(5)) + Math.Cos(tAng * tDyo) * tPos1
                                     tPos1 = Val(tTxtData2(6)) + Math.Sin(tAng * tDyo) * tPos1
                                 End If
-                            ElseIf tDyo3 = 2 Then
-                                tDyo2 = Val(tTxtData2(10))
-                                If tDyo2 = 0 Then
+                            ElseIf tHJust = 2 Then
+                                tVJust = Val(tTxtData2(10))
+                                If tVJust = 0 Then
                                     tDyo = 180 - tDyo + Val(tTxtData2(8))
                                     tPos2 = Math.Cos(tAng * tDyo) * tPos + Val(tTxtData2(5))
                                     tPos1 = Math.Sin(tAng * tDyo) * tPos + Val(tTxtData2(6))
-                                ElseIf tDyo2 = 1 Then
+                                ElseIf tVJust = 1 Then
                                     tDyo = Val(tTxtData2(8)) + tDyo
                                     tPos2 = Math.Cos(tAng * tDyo) * tPos + Val(tTxtData2(1))
                                     tPos1 = Math.Sin(tAng * tDyo) * tPos + Val(tTxtData2(2))
-                                ElseIf tDyo2 = 2 Then
+                                ElseIf tVJust = 2 Then
                                     tDyo = 180 + Val(tTxtData2(8))
                                     ' Same ordering as above: tPos1 has to read the half width
                                     ' before tPos2 changes.
                                     tPos1 = Math.Sin(tAng * tDyo) * tPos2 + Val(tTxtData2(6))
                                     tPos2 = Math.Cos(tAng * tDyo) * tPos2 + Val(tTxtData2(5))
-                                ElseIf tDyo2 = 3 Then
+                                ElseIf tVJust = 3 Then
                                     tDyo = Val(tTxtData2(8)) + tDyo + 180
                                     tPos2 = Val(tTxtData2(5)) + Math.Cos(tAng * tDyo) * tPos
                                     tPos1 = Val(tTxtData2(6)) + Math.Sin(tAng * tDyo) * tPos
                                 End If
-                            ElseIf tDyo3 = 3 Then
+                            ElseIf tHJust = 3 Then
                                 ' Justifications 3 and 5 take half the X distance between the
                                 ' first and second points as the half width.
                                 tPos2 = Math.Abs((Val(tTxtData2(1)) - Val(tTxtData2(5)))) / 2
@@ -288,10 +287,10 @@ Module Module1
                                 End If
                                 tPos2 = Math.Cos(tAng * tDyo) * tPos + Val(tTxtData2(1))
                                 tPos1 = Math.Sin(tAng * tDyo) * tPos + Val(tTxtData2(2))
-                            ElseIf tDyo3 = 4 Then
+                            ElseIf tHJust = 4 Then
                                 tPos2 = Val(tTxtData2(5))
                                 tPos1 = Val(tTxtData2(6))
-                            ElseIf tDyo3 = 5 Then
+                            ElseIf tHJust = 5 Then
                                 tPos2 = Math.Abs((Val(tTxtData2(1)) - Val(tTxtData2(5)))) / 2
                                 tPos = Math.Sqrt(tPos2 ^ 2 + tPos1 ^ 2)
                                 If tPos2 = 0 Then
@@ -442,10 +441,10 @@ Module Module1
                 tDfTextData = Filter(tDfData3, tBlkLoc, True, vbBinaryCompare)
                 If UBound(tDfTextData) <> -1 Then
                     For tNo = 0 To UBound(tDfTextData)
-                        tDyo4 = Split(tDfTextData(tNo), vbCr)
+                        tMember = Split(tDfTextData(tNo), vbCr)
                         ' Copies carry no Loc field, so they are never matched as block members
                         ' again and survive the handle filter below.
-                        tDfData3(tCntTxt) = "Text:" & vbCr & tDyo4(1) & vbCr & "Xr:" & vbCr & Val(tDyo4(3)) * Val(tTxtData2(7)) + Val(tTxtData2(5)) & vbCr & "Yr:" & vbCr & Val(tDyo4(5)) * Val(tTxtData2(8)) + Val(tTxtData2(6)) & vbCr
+                        tDfData3(tCntTxt) = "Text:" & vbCr & tMember(1) & vbCr & "Xr:" & vbCr & Val(tMember(3)) * Val(tTxtData2(7)) + Val(tTxtData2(5)) & vbCr & "Yr:" & vbCr & Val(tMember(5)) * Val(tTxtData2(8)) + Val(tTxtData2(6)) & vbCr
                         tCntTxt = tCntTxt + 1
 
                         ' The check runs after the increment and stops at the last slot.
@@ -460,8 +459,8 @@ Module Module1
                 tDfTextData = Filter(tDfData2, tBlkLoc, True, vbBinaryCompare)
                 If UBound(tDfTextData) <> -1 Then
                     For tNo = 0 To UBound(tDfTextData)
-                        tDyo4 = Split(tDfTextData(tNo), vbCr)
-                        tDfData2(tCntLn) = "Line:" & vbCr & Val(tDyo4(1)) * Val(tTxtData2(7)) + Val(tTxtData2(5)) & vbCr & Val(tDyo4(2)) * Val(tTxtData2(8)) + Val(tTxtData2(6)) & vbCr & Val(tDyo4(3)) * Val(tTxtData2(7)) + Val(tTxtData2(5)) & vbCr & Val(tDyo4(4)) * Val(tTxtData2(8)) + Val(tTxtData2(6)) & vbCr
+                        tMember = Split(tDfTextData(tNo), vbCr)
+                        tDfData2(tCntLn) = "Line:" & vbCr & Val(tMember(1)) * Val(tTxtData2(7)) + Val(tTxtData2(5)) & vbCr & Val(tMember(2)) * Val(tTxtData2(8)) + Val(tTxtData2(6)) & vbCr & Val(tMember(3)) * Val(tTxtData2(7)) + Val(tTxtData2(5)) & vbCr & Val(tMember(4)) * Val(tTxtData2(8)) + Val(tTxtData2(6)) & vbCr
                         tCntLn = tCntLn + 1
 
                         If tCntLn = UBound(tDfData2) Then
